@@ -133,7 +133,7 @@ Public Class frmMain
             If sStandardKategorie = "" Then
                 cmbKategorie.SelectedValue = 0
             Else
-                cmbKategorie.SelectedValue = sStandardKategorie
+                cmbKategorie.SelectedValue = CInt(sStandardKategorie)
             End If
         End If
 
@@ -146,7 +146,7 @@ Public Class frmMain
             If sStandardProjekt = "" Then
                 cmbProjekt.SelectedValue = 0
             Else
-                cmbProjekt.SelectedValue = sStandardProjekt
+                cmbProjekt.SelectedValue = CInt(sStandardProjekt)
             End If
         End If
 
@@ -554,11 +554,11 @@ Public Class frmMain
                 If Not (sVersionNumber = "") Then
                     aNumber = sVersionNumber.Split("."c)
                     '  MySQL 5.1.49, MySQL 5.1.50, MySQL 5.1.51 und MySQL 5.1.52 werden nicht unterstützt.
-                    If aNumber(0) < "5" Then
+                    If aNumber(0) < 5 Then
                         lblMySQLNotSupported.Visible = True
-                    ElseIf aNumber(0) = "5" And aNumber(1) < "1" Then
+                    ElseIf aNumber(0) = "5" And aNumber(1) < 1 Then
                         lblMySQLNotSupported.Visible = True
-                    ElseIf aNumber(0) = "5" And aNumber(1) = "1" And aNumber(2) < "34" Then
+                    ElseIf aNumber(0) = "5" And aNumber(1) = "1" And aNumber(2) < 34 Then
                         lblMySQLNotSupported.Visible = True
                     Else
                         Select Case sVersionNumber
