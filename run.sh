@@ -6,6 +6,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+export FONTCONFIG_FILE=$PWD/stubs/fonts.conf   # stand-in for the Windows fonts the window names
 UPDATE_PORT=${UPDATE_PORT:-8089}
 DB_PASSWORD=ENCRYPTED_DB_PASSWORD_PLACEHOLDER   # what cFunctions.DCP hands the program
 files=stubs/UpdateServer/files
