@@ -15,9 +15,17 @@ build() {
     # The update server's folder: the SYNC stand-in as 2.1 and the program itself, built as 1.1, as zalviRio.exe
     dotnet build stubs/selnoTor_SYNC -nologo -v q -p:Version=2.1 -o build/sync21
     cp build/sync21/selnoTor_SYNC.exe "$files/"
+    dotnet build stubs/selnoTor_SYNC -nologo -v q -p:Version=0.30 -o build/sync030   # an older version for the tests
     dotnet build src -nologo -v q -p:Version=1.1 -o build/app11
     cp build/app11/selnoTorSYNCSettings.exe "$files/zalviRio.exe"
     dotnet build stubs/UpdateServer -nologo -v q
+    # The update server stand-in's certificate for downloads.example (a PKCS#12 form that Mono reads)
+    if [ ! -f build/downloads.example.pfx ]; then
+        openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=downloads.example \
+            -addext subjectAltName=DNS:downloads.example -keyout build/downloads.example.key -out build/downloads.example.crt 2>/dev/null
+        openssl pkcs12 -export -in build/downloads.example.crt -inkey build/downloads.example.key -passout pass: \
+            -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 -out build/downloads.example.pfx
+    fi
     dotnet build "$1" -nologo -v q
 }
 
@@ -36,10 +44,13 @@ database() {   # $1: database name, $2: "new" to create it anew
 services() {
     started=""
     if ! (exec 3<>/dev/tcp/127.0.0.1/$UPDATE_PORT) 2>/dev/null; then
-        mono stubs/UpdateServer/bin/Debug/net48/UpdateServer.exe "$UPDATE_PORT" "$files" > build/updateserver.log 2>&1 &
+        mono stubs/UpdateServer/bin/Debug/net48/UpdateServer.exe "$UPDATE_PORT" "$files" build/downloads.example.pfx \
+            > build/updateserver.log 2>&1 &
         started="$!"
     fi
     export http_proxy=http://127.0.0.1:$UPDATE_PORT/
+    # Mono trusts the stand-in's certificate in the user store of the AppData folder the program runs with
+    cert-sync --user build/downloads.example.crt >/dev/null
     if [ -z "${DISPLAY:-}" ]; then
         Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
         started="$started $!"
@@ -53,8 +64,9 @@ case "${1:-}" in
     test)
         build tests
         database selnotor_test new
+        export XDG_CONFIG_HOME=$(mktemp -d)
         services
-        XDG_CONFIG_HOME=$(mktemp -d) dotnet test tests --no-build -nologo
+        dotnet test tests --no-build -nologo
         ;;
     start)
         build src

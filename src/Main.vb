@@ -49,9 +49,8 @@ Module Main
                             ffvi = FileVersionInfo.GetVersionInfo(sLocalProg)
                             Dim sAppVerionLocal As String = ffvi.ProductMajorPart & "." & ffvi.ProductMinorPart
 
-                            ' Versions become whole numbers with the dot removed, e.g. 2.1 becomes
-                            ' 21.
-                            If CInt(sAppVerionLocal.Replace(".", "")) <= CInt(sAppVerionCurrent.Replace(".", "")) Then
+                            ' Versions are compared part by part, e.g. 1.10 is newer than 1.9.
+                            If New Version(sAppVerionLocal) <= New Version(sAppVerionCurrent) Then
                                 ' Lokal kopierte Datei ist GLEICH oder AELTER als das aktuelle Programm,
                                 ' kann also ruhigen Gewissens gelöscht werden
                                 Try
@@ -95,7 +94,7 @@ Module Main
                         Prog.Start()
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, sAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
                 ' This branch always exits, even without an argument or after a failed copy.

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports System.Reflection
 
 Public Class frmMain
-    Private Const sDownloadLink As String = "http://downloads.example/sync/"
+    Private Const sDownloadLink As String = "https://downloads.example/sync/"
     Private Const sCopyright = "© 1997-2016 selnoTor Software GmbH"
     Private Const sStatusSaveSettings As String = "Einstellungen wurden übernommen."
     Private Const sCloseStatus As String = "SYNC-Status wird beendet..."
@@ -354,6 +354,7 @@ Public Class frmMain
 
                 ' Server-Connection zur Datenbank hergestellt -> nun Einstellungen in SYNC.ini speichern (wenn OK)
                 If SaveSettings() = True Then
+                    SetSettingsTemp(True)
                     ' Einstellungen ok übernommen. Sync schließen
                     CloseSYNC()
 
@@ -647,7 +648,7 @@ Public Class frmMain
         Dim charNr As Integer = Asc(e.KeyChar)
         Select Case charNr
             Case 48 To 57
-                If txtPort.Text.Length - txtPort.SelectionLength > 5 Then
+                If txtPort.Text.Length - txtPort.SelectionLength > 4 Then
                     e.Handled = True
                 End If
             Case 8
@@ -709,7 +710,7 @@ Public Class frmMain
                         Case 0
                             ' selnoTor_SYNC.exe
                             lblVersion_SYNC_Available.Text = fi.ProductMajorPart & "." & fi.ProductMinorPart
-                            If CInt(lblVersion_SYNC_Available.Text.Replace(".", "")) <= CInt(lblVersion_SYNC_Installed.Text.Replace(".", "")) Then
+                            If New Version(lblVersion_SYNC_Available.Text) <= New Version(lblVersion_SYNC_Installed.Text) Then
                                 Try
                                     ' Neue Versionsdatei löschen
                                     IO.File.Delete(sDatei)
@@ -767,7 +768,7 @@ Public Class frmMain
         Dim i As Integer
 
         If lblVersion_SYNC_Available.Text <> "-" And lblVersion_SYNC_Installed.Text <> "-" Then
-            If CInt(lblVersion_SYNC_Available.Text.Replace(".", "")) > CInt(lblVersion_SYNC_Installed.Text.Replace(".", "")) Then
+            If New Version(lblVersion_SYNC_Available.Text) > New Version(lblVersion_SYNC_Installed.Text) Then
                 i += 1
             End If
         End If
@@ -822,6 +823,7 @@ Public Class frmMain
                             IO.File.Copy(sDatei_Source, sDatei_Dest, True)
                         Catch ex As Exception
                             Log(ex.Message)
+                            Continue For
                         End Try
                         If i = 0 Then
                             iCount_SYNC_Updated += 1

@@ -43,16 +43,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub SameVersionCopyInAppDataIsDeletedAndTheWindowOpens()
+    Public Sub SameOrOlderCopyInAppDataIsDeletedAndTheWindowOpens()
         Dim sExe As String = InstallProgram()
         Dim sConfigHome As String = NewTempFolder()
         Dim sLocalCopy As String = Path.Combine(AppDataFolder(sConfigHome), "zalviRio.exe")
-        File.Copy(sExe, sLocalCopy)
+        ' The same version, then 0.30, which is older than 1.0
+        For Each sCopy As String In {sExe, RepoPath("build/sync030/selnoTor_SYNC.exe")}
+            File.Copy(sCopy, sLocalCopy)
 
-        StartProcess(sExe, sConfigHome)
-        Assert.True(WaitFor(Function() Not File.Exists(sLocalCopy)))
-        Assert.Equal("1.0", Version(sExe))
-        AssertWindowOpensAndClose(sExe)
+            StartProcess(sExe, sConfigHome)
+            Assert.True(WaitFor(Function() Not File.Exists(sLocalCopy)))
+            Assert.Equal("1.0", Version(sExe))
+            AssertWindowOpensAndClose(sExe)
+        Next
     End Sub
 
     <Fact>
