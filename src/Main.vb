@@ -45,12 +45,12 @@ Module Main
                     If bStartProgramm Then
                         If IO.File.Exists(sLocalProg) Then
                             ffvi = FileVersionInfo.GetVersionInfo(System.Windows.Forms.Application.ExecutablePath)
-                            Dim sAppVerionCurrent As String = ffvi.ProductMajorPart & "." & ffvi.ProductMinorPart
+                            Dim sAppVersionCurrent As String = ffvi.ProductMajorPart & "." & ffvi.ProductMinorPart
                             ffvi = FileVersionInfo.GetVersionInfo(sLocalProg)
-                            Dim sAppVerionLocal As String = ffvi.ProductMajorPart & "." & ffvi.ProductMinorPart
+                            Dim sAppVersionLocal As String = ffvi.ProductMajorPart & "." & ffvi.ProductMinorPart
 
                             ' Versions are compared part by part, e.g. 1.10 is newer than 1.9.
-                            If New Version(sAppVerionLocal) <= New Version(sAppVerionCurrent) Then
+                            If New Version(sAppVersionLocal) <= New Version(sAppVersionCurrent) Then
                                 ' Lokal kopierte Datei ist GLEICH oder AELTER als das aktuelle Programm,
                                 ' kann also ruhigen Gewissens gelöscht werden
                                 Try
@@ -103,9 +103,9 @@ Module Main
             End If
         End If
 
-        Dim fastStartMAIN As New frmMain
-        fastStartMAIN.ShowDialog()
-        fastStartMAIN.Dispose()
+        Dim oFrmMain As New frmMain
+        oFrmMain.ShowDialog()
+        oFrmMain.Dispose()
         System.Windows.Forms.Application.Exit()
         End
     End Sub
