@@ -29,7 +29,7 @@ Partial Class frmMain
         Me.txtPort = New System.Windows.Forms.TextBox()
         Me.lblDatenbank = New System.Windows.Forms.Label()
         Me.txtDatenbank = New System.Windows.Forms.TextBox()
-        Me.lblREST = New System.Windows.Forms.Label()
+        Me.lblServerVerbindungsdaten = New System.Windows.Forms.Label()
         Me.tabMain = New System.Windows.Forms.TabControl()
         Me.tabPageVerbindungsdaten = New System.Windows.Forms.TabPage()
         Me.lblMySQLNotSupported = New System.Windows.Forms.Label()
@@ -172,16 +172,16 @@ Partial Class frmMain
         Me.txtDatenbank.Size = New System.Drawing.Size(150, 20)
         Me.txtDatenbank.TabIndex = 2
         '
-        'lblREST
+        'lblServerVerbindungsdaten
         '
-        Me.lblREST.AutoSize = True
-        Me.lblREST.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblREST.ForeColor = System.Drawing.Color.RoyalBlue
-        Me.lblREST.Location = New System.Drawing.Point(6, 15)
-        Me.lblREST.Name = "lblREST"
-        Me.lblREST.Size = New System.Drawing.Size(191, 14)
-        Me.lblREST.TabIndex = 85
-        Me.lblREST.Text = "SERVER-VERBINDUNGSDATEN"
+        Me.lblServerVerbindungsdaten.AutoSize = True
+        Me.lblServerVerbindungsdaten.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblServerVerbindungsdaten.ForeColor = System.Drawing.Color.RoyalBlue
+        Me.lblServerVerbindungsdaten.Location = New System.Drawing.Point(6, 15)
+        Me.lblServerVerbindungsdaten.Name = "lblServerVerbindungsdaten"
+        Me.lblServerVerbindungsdaten.Size = New System.Drawing.Size(191, 14)
+        Me.lblServerVerbindungsdaten.TabIndex = 85
+        Me.lblServerVerbindungsdaten.Text = "SERVER-VERBINDUNGSDATEN"
         '
         'tabMain
         '
@@ -204,7 +204,7 @@ Partial Class frmMain
         Me.tabPageVerbindungsdaten.Controls.Add(Me.lblMySQLVersion)
         Me.tabPageVerbindungsdaten.Controls.Add(Me.butVerbindungTesten)
         Me.tabPageVerbindungsdaten.Controls.Add(Me.txtServer)
-        Me.tabPageVerbindungsdaten.Controls.Add(Me.lblREST)
+        Me.tabPageVerbindungsdaten.Controls.Add(Me.lblServerVerbindungsdaten)
         Me.tabPageVerbindungsdaten.Controls.Add(Me.lblServer)
         Me.tabPageVerbindungsdaten.Controls.Add(Me.lblDatenbank)
         Me.tabPageVerbindungsdaten.Controls.Add(Me.txtPort)
@@ -702,7 +702,7 @@ Partial Class frmMain
     Friend WithEvents txtPort As System.Windows.Forms.TextBox
     Friend WithEvents lblDatenbank As System.Windows.Forms.Label
     Friend WithEvents txtDatenbank As System.Windows.Forms.TextBox
-    Friend WithEvents lblREST As System.Windows.Forms.Label
+    Friend WithEvents lblServerVerbindungsdaten As System.Windows.Forms.Label
     Friend WithEvents tabMain As System.Windows.Forms.TabControl
     Friend WithEvents tabPageVerbindungsdaten As System.Windows.Forms.TabPage
     Friend WithEvents butUpdatesSuchen As System.Windows.Forms.Button
