@@ -23,7 +23,7 @@ Public Class frmMain
         ' Dieser Aufruf ist für den Windows Form-Designer erforderlich.
         InitializeComponent()
 
-        Text = "selnoTor SYNC-Einstellungen"
+        Text = sAppTitle
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
@@ -437,13 +437,11 @@ Public Class frmMain
         ' Bei Fehler Abbruch
         Me.Cursor = Cursors.WaitCursor	' Mauszeiger auf Bearbeitung
 
-        Dim con As CoreLab.MySql.MySqlCommand
         Dim cn As Object = Nothing
         Dim strConn As String
         Dim sUserName As String = "selnoTor"
         Dim sPassword As String = ""
 
-        con = Nothing
         sPassword = ""
 
         sServer = txtServer.Text.Trim
